@@ -1,4 +1,5 @@
 Imports System.Diagnostics
+Imports System.Reflection
 
 ''' <summary>
 ''' Runs MTForm as the program does: shown, with its timers ticking on the test's own thread.
@@ -12,6 +13,38 @@ Friend Module FormRunner
         Application.DoEvents()
         If Form.QuantityCalculationToolStripMenuItem.Checked <> Calculation Then Form.QuantityCalculationToolStripMenuItem.PerformClick()
         Return Form
+    End Function
+
+    ''' <summary>Points the form at a device stand-in; DeviceType is the DeviceType list's index.</summary>
+    Public Sub Connect(ByVal Form As MTForm, ByVal Port As Integer, ByVal SlaveAddress As Integer, Optional ByVal DeviceType As Integer = 0)
+        Form.IP1.Text = "127.0.0.1"
+        Form.IPPort.Value = Port
+        Form.A1.Value = SlaveAddress
+        Form.DeviceTypeID.SelectedIndex = DeviceType
+    End Sub
+
+    ''' <summary>Clicks Read or Write and waits until the form shows the run as stopped.</summary>
+    Public Sub RunAndWait(ByVal Form As MTForm, ByVal Button As Button)
+        Dim Before As String = Form.Thread_Stop.Text
+        Button.PerformClick()
+        PumpUntil(Function() Form.Thread_Stop.Text <> Before AndAlso Form.ComStatus.Text = "Stop")
+    End Sub
+
+    ''' <summary>A click on a control without a PerformClick, such as a label.</summary>
+    Public Sub Click(ByVal Target As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {EventArgs.Empty})
+    End Sub
+
+    Public Function Lines(ByVal List As ListBox) As String()
+        Return List.Items.Cast(Of Object).Select(Function(Item) Item.ToString()).ToArray()
+    End Function
+
+    ''' <summary>A port on 127.0.0.1 that nothing listens on.</summary>
+    Public Function FreePort() As Integer
+        Dim Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Listener.Start()
+        FreePort = CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
+        Listener.Stop()
     End Function
 
     ''' <summary>Pumps the window's messages and timers until Done holds, at most Seconds.</summary>
