@@ -183,8 +183,8 @@ Partial Public Class MTForm
                     xmlWrite.WriteElementString("TimeOut", T1.Text)
                     xmlWrite.WriteElementString("Attempt", S1.Text)
                     ' Integers, Decimals and Booleans become strings through implicit conversion
-                    ' here. The load handler reads the numeric values back with Convert.ToInt32,
-                    ' so they are expected to be whole numbers.
+                    ' here. The load handler reads them back with Convert.ToInt32, or with
+                    ' Convert.ToDecimal for the controls that take decimal places.
                     xmlWrite.WriteElementString("DeviceType", DeviceTypeID.SelectedIndex)
                     xmlWrite.WriteElementString("RefreshTime", RefTime.Value)
                     xmlWrite.WriteElementString("Read1Checked", CheckBox1.Checked)
@@ -282,8 +282,9 @@ Partial Public Class MTForm
         Try
             ' Elements are matched by name, so their order in the file does not matter. Unknown
             ' elements are ignored, and a missing element leaves its control unchanged. If a value
-            ' fails to convert, every control set before it keeps its new value.
-            For Each node In xmldoc.ChildNodes.Item(1).ChildNodes
+            ' fails to convert, every control set before it keeps its new value. The type combos
+            ' come first, as they set the limits of the values that the file holds before them.
+            For Each node In xmldoc.ChildNodes.Item(1).ChildNodes.Cast(Of XmlNode)().OrderBy(Function(n) Array.IndexOf({"WT1", "WT2", "ConvType"}, n.Name) < 0)
                 Select Case node.Name
                     Case "IP" : IP1.Text = node.InnerText
                     Case "Port" : IPPort.Text = node.InnerText
@@ -318,22 +319,22 @@ Partial Public Class MTForm
                     Case "Bit2" : Bit2.Value = Convert.ToInt32(node.InnerText)
                     Case "V2" : V2.Value = Convert.ToInt32(node.InnerText)
                     Case "WT2" : WT2.SelectedIndex = Convert.ToInt32(node.InnerText)
-                    Case "ConvVal" : ConvVal.Value = Convert.ToInt32(node.InnerText)
+                    Case "ConvVal" : ConvVal.Value = Convert.ToDecimal(node.InnerText)
                     Case "ConvType" : ConvType.SelectedIndex = Convert.ToInt32(node.InnerText)
                     Case "ModbusDataType" : ModbusDataType.SelectedIndex = Convert.ToInt32(node.InnerText)
                     Case "ScaleDataType" : ScaleDataType.SelectedIndex = Convert.ToInt32(node.InnerText)
                     Case "Pointer" : Pointer.Value = Convert.ToInt32(node.InnerText)
-                    Case "Multiplier" : Multiplier.Value = Convert.ToInt32(node.InnerText)
-                    Case "Offset" : Offset.Value = Convert.ToInt32(node.InnerText)
+                    Case "Multiplier" : Multiplier.Value = Convert.ToDecimal(node.InnerText)
+                    Case "Offset" : Offset.Value = Convert.ToDecimal(node.InnerText)
                     Case "SelectMask" : SelectMask.SelectedIndex = Convert.ToInt32(node.InnerText)
                     Case "CustomMask" : CustomMask.Value = Convert.ToInt32(node.InnerText)
                     Case "MeasureErrorEnabled" : MeasureErrorEnabled.Checked = Convert.ToBoolean(node.InnerText)
-                    Case "MeasureErrorValue" : MeasureErrorValue.Value = Convert.ToInt32(node.InnerText)
+                    Case "MeasureErrorValue" : MeasureErrorValue.Value = Convert.ToDecimal(node.InnerText)
                     Case "MeasureErrorChangeEnabled" : MeasureErrorChangeEnabled.Checked = Convert.ToBoolean(node.InnerText)
-                    Case "MeasureErrorChangeValue" : MeasureErrorChangeValue.Value = Convert.ToInt32(node.InnerText)
+                    Case "MeasureErrorChangeValue" : MeasureErrorChangeValue.Value = Convert.ToDecimal(node.InnerText)
                     Case "ThresholdEnabled" : ThresholdEnabled.Checked = Convert.ToBoolean(node.InnerText)
-                    Case "ThresholdMin" : ThresholdMin.Value = Convert.ToInt32(node.InnerText)
-                    Case "ThresholdMax" : ThresholdMax.Value = Convert.ToInt32(node.InnerText)
+                    Case "ThresholdMin" : ThresholdMin.Value = Convert.ToDecimal(node.InnerText)
+                    Case "ThresholdMax" : ThresholdMax.Value = Convert.ToDecimal(node.InnerText)
                 End Select
             Next
         Catch ex As Exception

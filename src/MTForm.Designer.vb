@@ -481,6 +481,7 @@ Partial Class MTForm
                     Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.ListBox1.FormattingEnabled = True
         Me.ListBox1.HorizontalScrollbar = True
+        Me.ListBox1.IntegralHeight = False
         Me.ListBox1.Location = New System.Drawing.Point(8, 387)
         Me.ListBox1.Name = "ListBox1"
         Me.ListBox1.Size = New System.Drawing.Size(352, 277)
@@ -502,6 +503,7 @@ Partial Class MTForm
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ListBox2.FormattingEnabled = True
         Me.ListBox2.HorizontalScrollbar = True
+        Me.ListBox2.IntegralHeight = False
         Me.ListBox2.Location = New System.Drawing.Point(369, 387)
         Me.ListBox2.Name = "ListBox2"
         Me.ListBox2.Size = New System.Drawing.Size(308, 277)

@@ -35,6 +35,43 @@ Friend Module FormRunner
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>
+    ''' Answers the next window that Fits as a person would: Answer runs on it once it shows. A
+    ''' dialog's own loop ticks this timer, as it runs on the test's thread.
+    ''' </summary>
+    Public Function AnswerWindow(ByVal Fits As Func(Of Form, Boolean), ByVal Answer As Action(Of Form)) As IDisposable
+        Dim Watcher As New Timer With {.Interval = 50}
+        AddHandler Watcher.Tick, Sub()
+                                     Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Fits)
+                                     If Dialog Is Nothing Then Return
+                                     Watcher.Dispose()
+                                     Answer(Dialog)
+                                 End Sub
+        Watcher.Start()
+        Return Watcher
+    End Function
+
+    ''' <summary>Types Path into the next file dialog and accepts it.</summary>
+    Public Sub AnswerFileDialog(ByVal Path As String)
+        AnswerWindow(Function(Dialog) Dialog.Modal AndAlso Dialog.Controls.OfType(Of ComboBox)().Any(),
+                    Sub(Dialog)
+                        Dialog.Controls.OfType(Of ComboBox)().First(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = Path
+                        Dialog.Controls.OfType(Of Button)().First(Function(B) B.Text = "Save" Or B.Text = "Open").PerformClick()
+                    End Sub)
+    End Sub
+
+    ''' <summary>Where Mono's message box keeps its text.</summary>
+    Private ReadOnly MessageText As FieldInfo = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic).GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+
+    ''' <summary>Closes the next message box and gives its text to Shown.</summary>
+    Public Function AnswerMessageBox(ByVal Shown As Action(Of String)) As IDisposable
+        Return AnswerWindow(Function(Dialog) MessageText IsNot Nothing AndAlso MessageText.DeclaringType Is Dialog.GetType(),
+                    Sub(Dialog)
+                        Shown(MessageText.GetValue(Dialog))
+                        Dialog.Close()
+                    End Sub)
+    End Function
+
     Public Function Lines(ByVal List As ListBox) As String()
         Return List.Items.Cast(Of Object).Select(Function(Item) Item.ToString()).ToArray()
     End Function
