@@ -212,6 +212,22 @@ Public Class MenuJobTests
     End Sub
 
     <Fact>
+    Public Sub AboutShowsTitleAndVersionAndCloses()
+        Using Form As MTForm = ShowForm()
+            Dim Shown As String = Nothing
+            AnswerWindow(Function(Window) TypeOf Window Is About,
+                         Sub(Window)
+                             Dim Box As About = Window
+                             Shown = Box.TitleLabel.Text & " " & Box.VersionLabel.Text
+                             Box.OKButton.PerformClick()
+                         End Sub)
+            Form.AboutToolStripMenuItem1.PerformClick()
+            Assert.Equal("ModbusKom Version " & GetType(MTForm).Assembly.GetName().Version.ToString(), Shown)
+            Assert.Empty(Application.OpenForms.OfType(Of About)())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OpenRefusesAFileThatIsNotASettingsFile()
         Dim File As String = Path.Combine(Folder, "other.ams")
         IO.File.WriteAllText(File, "<?xml version=""1.0""?><settings generator=""SomethingElse""><Port>1</Port></settings>")
