@@ -92,7 +92,7 @@ Public Class ModBusClass
         For Each Dev In Devices
             DeviceID = Dev.DeviceID
             Dim Code As Integer
-            Dim Answer() As Byte = Request(Dev, New Byte() {Dev.TypeRegister, Dev.StartRegister >> 8, Dev.StartRegister And &HFF, Dev.NumberRegister >> 8, Dev.NumberRegister And &HFF}, Code, MessageErrorNumber, SentMessageNumber)
+            Dim Answer() As Byte = Request(Dev, RequestPdu(Dev.TypeRegister, Dev.StartRegister, Dev.NumberRegister), Code, MessageErrorNumber, SentMessageNumber)
             If Code < 0 Then SumResultCode = Code
 
             For i = 0 To Dev.NumberRegister - 1
@@ -125,7 +125,7 @@ Public Class ModBusClass
             Dim Code As Integer
             Dim Pdu() As Byte
             If Dev.TypeRegister = 5 Then
-                Pdu = New Byte() {5, Dev.SetRegister >> 8, Dev.SetRegister And &HFF, IIf(Dev.SetRegValue = 0, 0, &HFF), 0}
+                Pdu = RequestPdu(5, Dev.SetRegister, IIf(Dev.SetRegValue = 0, 0, &HFF00))
             Else
                 Pdu = RegisterWritePdu(Dev, Dev.SetRegister, Dev.SetRegValue)
             End If
@@ -150,7 +150,7 @@ Public Class ModBusClass
         For Each Dev In Devices
             DeviceID = Dev.DeviceID
             Dim Code As Integer
-            Dim Answer() As Byte = Request(Dev, New Byte() {3, Dev.SetRegister >> 8, Dev.SetRegister And &HFF, 0, 1}, Code, MessageErrorNumber, SentMessageNumber)
+            Dim Answer() As Byte = Request(Dev, RequestPdu(3, Dev.SetRegister, 1), Code, MessageErrorNumber, SentMessageNumber)
 
             If Answer IsNot Nothing Then
                 Dim Word As Integer = (CInt(Answer(2)) << 8) Or Answer(3)
@@ -174,13 +174,20 @@ Public Class ModBusClass
 #Region "    Private Function"
 
     ''' <summary>
+    ''' Function code, address and one 16-bit word (a quantity or a value), high bytes first.
+    ''' </summary>
+    Private Function RequestPdu(ByVal FunctionCode As Integer, ByVal Address As Integer, ByVal Word As Integer) As Byte()
+        Return New Byte() {FunctionCode, Address >> 8, Address And &HFF, (Word >> 8) And &HFF, Word And &HFF}
+    End Function
+
+    ''' <summary>
     ''' Function 06 for one register, or 16 with a single register for DeviceTypeID 3 and 4.
     ''' </summary>
     Private Function RegisterWritePdu(ByVal Dev As Device, ByVal Register As Integer, ByVal Value As Integer) As Byte()
         If Dev.DeviceTypeID = 3 Or Dev.DeviceTypeID = 4 Then
-            Return New Byte() {16, Register >> 8, Register And &HFF, 0, 1, 2, (Value >> 8) And &HFF, Value And &HFF}
+            Return RequestPdu(16, Register, 1).Concat(New Byte() {2, (Value >> 8) And &HFF, Value And &HFF}).ToArray()
         End If
-        Return New Byte() {6, Register >> 8, Register And &HFF, (Value >> 8) And &HFF, Value And &HFF}
+        Return RequestPdu(6, Register, Value)
     End Function
 
     ''' <summary>
