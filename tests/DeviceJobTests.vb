@@ -1,17 +1,10 @@
 Imports ModbusKom.ModBusClass
-Imports ModbusDevice
 
 ''' <summary>The reading and writing jobs, run from MTForm against the device stand-in.</summary>
 Public Class DeviceJobTests
     Implements IDisposable
 
     Private Device As ModbusDevice.ModbusDevice
-
-    Private Function StartDevice(ByVal Rtu As Boolean, ByVal SlaveAddress As Integer) As ModbusDevice.ModbusDevice
-        Device = New ModbusDevice.ModbusDevice(0, Rtu, SlaveAddress)
-        Device.Start()
-        Return Device
-    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Device IsNot Nothing Then Device.Stop()
@@ -21,7 +14,7 @@ Public Class DeviceJobTests
     <InlineData(0, False)>
     <InlineData(1, True)>
     Public Sub ReadShowsEachAddressWithItsValue(ByVal DeviceType As Integer, ByVal Rtu As Boolean)
-        StartDevice(Rtu, 5)
+        Device = StartDevice(Rtu, 5)
         Device.Registers(10) = 1234
         Device.Registers(11) = 65535
         Device.Coils(2) = True
@@ -45,7 +38,7 @@ Public Class DeviceJobTests
 
     <Fact>
     Public Sub AutoRefreshReadsUntilUnchecked()
-        StartDevice(False, 1)
+        Device = StartDevice(False, 1)
         Using Form As MTForm = ShowForm()
             Connect(Form, Device.Port, 1)
             Form.RefTime.Value = 500
@@ -65,7 +58,7 @@ Public Class DeviceJobTests
     <InlineData(2, False, 16)>
     <InlineData(3, True, 16)>
     Public Sub WriteSetsCoilAndRegister(ByVal DeviceType As Integer, ByVal Rtu As Boolean, ByVal RegisterFunction As Byte)
-        StartDevice(Rtu, 1)
+        Device = StartDevice(Rtu, 1)
         Using Form As MTForm = ShowForm()
             Connect(Form, Device.Port, 1, DeviceType)
             Form.WT1.SelectedIndex = 0 : Form.WR1.Value = 4 : Form.V1.Value = 1
@@ -85,7 +78,7 @@ Public Class DeviceJobTests
 
     <Fact>
     Public Sub WriteBitChangesOnlyThatBit()
-        StartDevice(False, 1)
+        Device = StartDevice(False, 1)
         Device.Registers(9) = &HF0F0
         Using Form As MTForm = ShowForm()
             Connect(Form, Device.Port, 1)
@@ -101,7 +94,7 @@ Public Class DeviceJobTests
 
     <Fact>
     Public Sub CalculateOnValuesReadFromTheDevice()
-        StartDevice(False, 1)
+        Device = StartDevice(False, 1)
         Device.Registers(22) = 10
         Using Form As MTForm = ShowForm(Calculation:=True)
             Connect(Form, Device.Port, 1)
@@ -143,7 +136,7 @@ Public Class DeviceJobTests
 
     <Fact>
     Public Sub SlaveThatNothingAnswersIsTriedAndTimesOut()
-        StartDevice(True, 1)
+        Device = StartDevice(True, 1)
         Using Form As MTForm = ShowForm()
             Connect(Form, Device.Port, 2, 1)
             Form.S1.Value = 3
@@ -159,7 +152,7 @@ Public Class DeviceJobTests
     <InlineData(False)>
     <InlineData(True)>
     Public Sub AddressPastTheTableGetsTheExceptionCode(ByVal Rtu As Boolean)
-        StartDevice(Rtu, 1)
+        Device = StartDevice(Rtu, 1)
         Dim Result As Integer() = ReadDirect(Device.Port, Rtu, 4090, 10)
         Assert.Equal({-102, 1, 1}, Result)
     End Sub

@@ -76,6 +76,12 @@ Friend Module FormRunner
         Return List.Items.Cast(Of Object).Select(Function(Item) Item.ToString()).ToArray()
     End Function
 
+    ''' <summary>Starts the device stand-in on a free port of 127.0.0.1.</summary>
+    Public Function StartDevice(Optional ByVal Rtu As Boolean = False, Optional ByVal SlaveAddress As Integer = 1) As ModbusDevice.ModbusDevice
+        StartDevice = New ModbusDevice.ModbusDevice(0, Rtu, SlaveAddress)
+        StartDevice.Start()
+    End Function
+
     ''' <summary>A port on 127.0.0.1 that nothing listens on.</summary>
     Public Function FreePort() As Integer
         Dim Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)

@@ -14,11 +14,6 @@ Public Class MenuJobTests
         Settings.LastDirectory = Folder
     End Sub
 
-    Private Sub StartDevice()
-        Device = New ModbusDevice.ModbusDevice(0, False, 1)
-        Device.Start()
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         If Device IsNot Nothing Then Device.Stop()
         Directory.Delete(Folder, True)
@@ -73,7 +68,7 @@ Public Class MenuJobTests
 
     <Fact>
     Public Sub CopyToClipboardHoldsTheTableOfTheLastRead()
-        StartDevice()
+        Device = StartDevice()
         Device.Registers(3) = 33
         Using Form As MTForm = ShowForm()
             Connect(Form, Device.Port, 1)
@@ -88,7 +83,7 @@ Public Class MenuJobTests
 
     <Fact>
     Public Sub LogTogglesAreKeptAndReadsAndErrorsGoToTheirFiles()
-        StartDevice()
+        Device = StartDevice()
         Device.Registers(0) = 77
         Settings.LogRegistersCSV = False
         Settings.LogEventsCSV = False
