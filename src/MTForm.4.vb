@@ -287,12 +287,12 @@ Partial Public Class MTForm
             For Each node In xmldoc.ChildNodes.Item(1).ChildNodes.Cast(Of XmlNode)().OrderBy(Function(n) Array.IndexOf({"WT1", "WT2", "ConvType"}, n.Name) < 0)
                 Select Case node.Name
                     Case "IP" : IP1.Text = node.InnerText
-                    Case "Port" : IPPort.Text = node.InnerText
-                    Case "SlaveAddress" : A1.Text = node.InnerText
-                    Case "TimeOut" : T1.Text = node.InnerText
-                    Case "Attempt" : S1.Text = node.InnerText
                     ' Integer indices and values go straight to the controls. An index or value
                     ' outside a control's range throws and stops the load at that element.
+                    Case "Port" : IPPort.Value = Convert.ToInt32(node.InnerText)
+                    Case "SlaveAddress" : A1.Value = Convert.ToInt32(node.InnerText)
+                    Case "TimeOut" : T1.Value = Convert.ToInt32(node.InnerText)
+                    Case "Attempt" : S1.Value = Convert.ToInt32(node.InnerText)
                     Case "DeviceType" : DeviceTypeID.SelectedIndex = Convert.ToInt32(node.InnerText)
                     Case "RefreshTime" : RefTime.Value = Convert.ToInt32(node.InnerText)
                     ' The save handler writes Booleans as "True"/"False", which Convert.ToBoolean

@@ -67,6 +67,23 @@ Public Class MenuJobTests
     End Sub
 
     <Fact>
+    Public Sub OpenPointsTheNextReadAtTheDeviceOfTheFile()
+        Device = StartDevice()
+        Device.Registers(0) = 55
+        Dim File As String = Path.Combine(Folder, "device.ams")
+        IO.File.WriteAllText(File, "<?xml version=""1.0""?><settings generator=""AVReporterModbusTester""><Port>" & Device.Port & "</Port><SlaveAddress>1</SlaveAddress></settings>")
+        Using Form As MTForm = ShowForm()
+            ' Typed as a user types, and taken by a read from a device that isn't there.
+            Form.IPPort.Text = FreePort() : Form.A1.Text = "7" : Form.N1.Value = 1
+            RunAndWait(Form, Form.Button1)
+            AnswerFileDialog(File)
+            Form.OpenToolStripMenuItem.PerformClick()
+            RunAndWait(Form, Form.Button1)
+            Assert.Equal({"Address:0 ;Value:55 ;Quality:Good ;Type:Holding Register"}, Lines(Form.ListBox1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CopyToClipboardHoldsTheTableOfTheLastRead()
         Device = StartDevice()
         Device.Registers(3) = 33
