@@ -182,15 +182,15 @@ Public Class DataTypeClass
                 Case 35 'Average 4 * SINT16 
                     Quantity = (C_SINT16(Registers(0)) + C_SINT16(Registers(1)) + C_SINT16(Registers(2)) + C_SINT16(Registers(3))) / 4
                 Case 36 'Multiplication 2 * UINT16  
-                    Quantity = Registers(0) * Registers(1)
+                    Quantity = CDbl(Registers(0)) * Registers(1)
                 Case 37 'Multiplication 2 * SINT16  
                     Quantity = C_SINT16(Registers(0)) * C_SINT16(Registers(1))
                 Case 38 'Multiplication 3 * UINT16  
-                    Quantity = Registers(0) * Registers(1) * Registers(2)
+                    Quantity = CDbl(Registers(0)) * Registers(1) * Registers(2)
                 Case 39 'Multiplication 3 * SINT16  
                     Quantity = C_SINT16(Registers(0)) * C_SINT16(Registers(1)) * C_SINT16(Registers(2))
                 Case 40 'Multiplication 4 * UINT16  
-                    Quantity = Registers(0) * Registers(1) * Registers(2) * Registers(3)
+                    Quantity = CDbl(Registers(0)) * Registers(1) * Registers(2) * Registers(3)
                 Case 41 'Multiplication 4 * SINT16  
                     Quantity = C_SINT16(Registers(0)) * C_SINT16(Registers(1)) * C_SINT16(Registers(2)) * C_SINT16(Registers(3))
                 Case 42 'A * 10 UINT16 ^ B
@@ -204,11 +204,11 @@ Public Class DataTypeClass
                 Case 45 'B * 10 SINT16 ^ A
                     Quantity = C_SINT16(Registers(1)) * System.Math.Pow(10, C_SINT16(Registers(0)))
                 Case 46 'AxB * 10 UINT16 ^ (C)
-                    Quantity = Registers(0) * Registers(1) * System.Math.Pow(10, Registers(2))
+                    Quantity = CDbl(Registers(0)) * Registers(1) * System.Math.Pow(10, Registers(2))
                 Case 47 'AxB * 10 SINT16 ^ (C)
                     Quantity = C_SINT16(Registers(0)) * C_SINT16(Registers(1)) * System.Math.Pow(10, C_SINT16(Registers(2)))
                 Case 48 'CxB * 10 UINT16 ^ (A)
-                    Quantity = Registers(2) * Registers(1) * System.Math.Pow(10, Registers(0))
+                    Quantity = CDbl(Registers(2)) * Registers(1) * System.Math.Pow(10, Registers(0))
                 Case 49 'CxB * 10 SINT16 ^ (A)
                     Quantity = C_SINT16(Registers(2)) * C_SINT16(Registers(1)) * System.Math.Pow(10, C_SINT16(Registers(0)))
                 Case 50 'A / Milli*10^B 

@@ -34,6 +34,12 @@ Public Class DataTypeClassTests
         AssertQuantity(123456, 15, 12, 3456)
         AssertQuantity(-0.5, 27, 2500)
         AssertQuantity(2500, 42, 25, 2)
+        ' Products of unsigned words may pass the Integer range.
+        AssertQuantity(50000.0 * 60000, 36, 50000, 60000)
+        AssertQuantity(3000.0 ^ 3, 38, 3000, 3000, 3000)
+        AssertQuantity(300.0 ^ 4, 40, 300, 300, 300, 300)
+        AssertQuantity(50000.0 * 60000 * 10, 46, 50000, 60000, 1)
+        AssertQuantity(50000.0 * 60000 * 10, 48, 1, 60000, 50000)
         AssertQuantity(1, 68, 1, 0, 0, 0)
         AssertQuantity(1234, 75, &H1234)
         AssertQuantity(2.5, 78, 10, 4)
