@@ -275,6 +275,7 @@ Partial Public Class MTForm
                 Exit Sub
             End If
         Catch ex As Exception
+            reader.Close()
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             Exit Sub
         End Try
