@@ -17,6 +17,8 @@ Imports System.Runtime.InteropServices
 Partial Public Class MTForm
     Inherits System.Windows.Forms.Form
 
+#Region " Windows Form Designer generated code "
+
     ''' <summary>
     ''' InitializeComponent creates every control declared below, so no code may touch them before
     ''' this call returns.
@@ -127,6 +129,8 @@ Partial Public Class MTForm
     Friend WithEvents MeasureErrorValue As System.Windows.Forms.NumericUpDown
     Friend WithEvents ToolStripStatusLabel7 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents LastExeNow As System.Windows.Forms.ToolStripStatusLabel
+
+#End Region
 
 #Region "Thread"
 
