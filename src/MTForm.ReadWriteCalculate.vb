@@ -78,7 +78,7 @@ Partial Public Class MTForm
 
     End Sub
 
-    Private Sub ID1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MTForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         OpenFileDialog1.FileName = ""
         SaveFileDialog1.FileName = ""
