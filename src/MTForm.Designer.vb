@@ -117,12 +117,12 @@ Partial Class MTForm
         Me.LogRegistersToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.LogEventsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.SettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.DisplayToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ResetStatusToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.QuantityCalculationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.AboutToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.OnlineHelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.ToolStripStatusLabel6 = New System.Windows.Forms.ToolStripStatusLabel
         Me.ComStatus = New System.Windows.Forms.ToolStripStatusLabel
@@ -1224,7 +1224,7 @@ Partial Class MTForm
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.SettingsToolStripMenuItem, Me.AboutToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.DisplayToolStripMenuItem, Me.HelpToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1064, 24)
@@ -1280,12 +1280,12 @@ Partial Class MTForm
         Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(338, 22)
         Me.ExitToolStripMenuItem.Text = "Exit"
         '
-        'SettingsToolStripMenuItem
+        'DisplayToolStripMenuItem
         '
-        Me.SettingsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ResetStatusToolStripMenuItem, Me.QuantityCalculationToolStripMenuItem})
-        Me.SettingsToolStripMenuItem.Name = "SettingsToolStripMenuItem"
-        Me.SettingsToolStripMenuItem.Size = New System.Drawing.Size(57, 20)
-        Me.SettingsToolStripMenuItem.Text = "&Display"
+        Me.DisplayToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ResetStatusToolStripMenuItem, Me.QuantityCalculationToolStripMenuItem})
+        Me.DisplayToolStripMenuItem.Name = "DisplayToolStripMenuItem"
+        Me.DisplayToolStripMenuItem.Size = New System.Drawing.Size(57, 20)
+        Me.DisplayToolStripMenuItem.Text = "&Display"
         '
         'ResetStatusToolStripMenuItem
         '
@@ -1299,25 +1299,25 @@ Partial Class MTForm
         Me.QuantityCalculationToolStripMenuItem.Size = New System.Drawing.Size(183, 22)
         Me.QuantityCalculationToolStripMenuItem.Text = "Quantity Calculation"
         '
-        'AboutToolStripMenuItem
-        '
-        Me.AboutToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpToolStripMenuItem, Me.AboutToolStripMenuItem1})
-        Me.AboutToolStripMenuItem.Name = "AboutToolStripMenuItem"
-        Me.AboutToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
-        Me.AboutToolStripMenuItem.Text = "&Help"
-        '
         'HelpToolStripMenuItem
         '
-        Me.HelpToolStripMenuItem.Image = My.Resources.Resources.help_16x16
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OnlineHelpToolStripMenuItem, Me.AboutToolStripMenuItem})
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
-        Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(137, 22)
-        Me.HelpToolStripMenuItem.Text = "Online Help"
+        Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
+        Me.HelpToolStripMenuItem.Text = "&Help"
         '
-        'AboutToolStripMenuItem1
+        'OnlineHelpToolStripMenuItem
         '
-        Me.AboutToolStripMenuItem1.Name = "AboutToolStripMenuItem1"
-        Me.AboutToolStripMenuItem1.Size = New System.Drawing.Size(137, 22)
-        Me.AboutToolStripMenuItem1.Text = "About"
+        Me.OnlineHelpToolStripMenuItem.Image = My.Resources.Resources.help_16x16
+        Me.OnlineHelpToolStripMenuItem.Name = "OnlineHelpToolStripMenuItem"
+        Me.OnlineHelpToolStripMenuItem.Size = New System.Drawing.Size(137, 22)
+        Me.OnlineHelpToolStripMenuItem.Text = "Online Help"
+        '
+        'AboutToolStripMenuItem
+        '
+        Me.AboutToolStripMenuItem.Name = "AboutToolStripMenuItem"
+        Me.AboutToolStripMenuItem.Size = New System.Drawing.Size(137, 22)
+        Me.AboutToolStripMenuItem.Text = "About"
         '
         'StatusStrip1
         '

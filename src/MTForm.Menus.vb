@@ -95,7 +95,7 @@ Partial Public Class MTForm
         End Select
         Return result
     End Function
-    Private Sub AboutToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem1.Click
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
         ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
         Dim NewForm As New About
         NewForm.ShowDialog()
@@ -361,7 +361,7 @@ Partial Public Class MTForm
     End Sub
 #End Region
 
-    Private Sub HelpToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HelpToolStripMenuItem.Click
+    Private Sub OnlineHelpToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OnlineHelpToolStripMenuItem.Click
         Try
             ' Opening the help page can fail when no browser is available; the error is shown to
             ' the user.

@@ -193,13 +193,13 @@ Public Class MenuJobTests
         Try
             Using Form As MTForm = ShowForm()
                 Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Browser)
-                Form.HelpToolStripMenuItem.PerformClick()
+                Form.OnlineHelpToolStripMenuItem.PerformClick()
                 PumpUntil(Function() File.Exists(Opened) AndAlso File.ReadAllText(Opened).Contains("http://www.modbus-help.example/forum/"))
 
                 Dim Message As String = Nothing
                 Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Path.Combine(Folder, "no-browser"))
                 Using AnswerMessageBox(Sub(Text) Message = Text)
-                    Form.HelpToolStripMenuItem.PerformClick()
+                    Form.OnlineHelpToolStripMenuItem.PerformClick()
                 End Using
                 Assert.Contains("could not load", Message)
             End Using
@@ -233,7 +233,7 @@ Public Class MenuJobTests
                              Shown = Box.TitleLabel.Text & " " & Box.VersionLabel.Text
                              Box.OKButton.PerformClick()
                          End Sub)
-            Form.AboutToolStripMenuItem1.PerformClick()
+            Form.AboutToolStripMenuItem.PerformClick()
             Assert.Equal("ModbusKom Version " & GetType(MTForm).Assembly.GetName().Version.ToString(), Shown)
             Assert.Empty(Application.OpenForms.OfType(Of About)())
         End Using
