@@ -270,7 +270,7 @@ Partial Public Class MTForm
             ' as node 0. A file without a declaration has no second child and ends in the error
             ' message. The generator check ignores case and must match the attribute written by
             ' the save handler.
-            If xmldoc.ChildNodes(1).Attributes("generator").Value.ToString.ToLower <> "avreportermodbustester" Then
+            If xmldoc.ChildNodes(1).Attributes("generator").Value.ToLower <> "avreportermodbustester" Then
                 MsgBox("This file is not created by AVReporter Communication Tester!", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -279,7 +279,6 @@ Partial Public Class MTForm
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             Exit Sub
         End Try
-        Dim objects As New ArrayList
         Try
             ' Elements are matched by name, so their order in the file does not matter. Unknown
             ' elements are ignored, and a missing element leaves its control unchanged. If a value
@@ -372,14 +371,14 @@ Partial Public Class MTForm
     End Sub
 
     ''' <summary>
-    ''' Index 0 is unsigned 16-bit, 0 to 65535 (32767 * 2 + 1). Index 1 is signed 16-bit, -32768 to
+    ''' Index 0 is unsigned 16-bit, 0 to 65535. Index 1 is signed 16-bit, -32768 to
     ''' 32767. Any other index allows ±100,000,000. Changing Minimum or Maximum clamps the current
     ''' ConvVal.Value into the new range.
     ''' </summary>
     Private Sub ConvType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ConvType.SelectedIndexChanged
         If ConvType.SelectedIndex = 0 Then
             ConvVal.Minimum = 0
-            ConvVal.Maximum = Int16.MaxValue * 2 + 1
+            ConvVal.Maximum = UInt16.MaxValue
         ElseIf ConvType.SelectedIndex = 1 Then
             ConvVal.Minimum = Int16.MinValue
             ConvVal.Maximum = Int16.MaxValue
